@@ -2,7 +2,7 @@ Imports MySql.Data.MySqlClient
 Imports System.Data.SQLite
 Public Class clsCloud
     Dim dbconn As SQLiteConnection = clsGeneral.EstablishConnection_SQLite()
-    Dim strconn = "Server=203.0.113.10;Database=monitor_db;Uid=appuser;Pwd=YOUR_PASSWORD;convert zero datetime=true"
+    Dim strconn = System.Configuration.ConfigurationManager.ConnectionStrings("CloudDB").ConnectionString
     Dim myconn As New MySqlConnection(strconn)
 
     Public Sub SyncSettingFromCloud()
@@ -344,6 +344,15 @@ Public Class clsCloud
         Dim da As New MySqlDataAdapter(cmd)
         da.Fill(dt)
         Return dt
+    End Function
+
+    Function GetCloud_LatestVersion()
+        Dim dt As New DataTable
+        Dim cmd As New MySqlCommand("SELECT Version FROM tblAppVersion WHERE Del=0 ORDER BY ReleaseDate DESC LIMIT 1", myconn)
+        Dim da As New MySqlDataAdapter(cmd)
+        da.Fill(dt)
+        If dt.Rows.Count = 0 Then Return ""
+        Return dt.Rows(0)("Version").ToString()
     End Function
 
     Public Sub SyncDataToCloud()

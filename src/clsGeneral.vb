@@ -20,7 +20,7 @@ Public Class clsGeneral
             ' The path is resolved against the current working directory, not the executable's
             ' folder, so starting from another directory opens a different pms.db.
             Dim aPath As String = System.Environment.CurrentDirectory
-            Dim cs As String = "Data Source=" & aPath & "\pms.db;Password=YOUR_DB_PASSWORD"
+            Dim cs As String = "Data Source=" & System.IO.Path.Combine(aPath, "pms.db")
             Dim con As SQLiteConnection = New SQLiteConnection(cs)
             con.Open()
             con.Close()
