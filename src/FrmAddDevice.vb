@@ -58,7 +58,12 @@ Public Class FrmAddDevice
 			End If
 
 			If paction = clsGeneral.PageAction.Add Then
-
+				' The text entered is the device's serial number, as the cloud knows it.
+				Dim clsCld As New clsCloud
+				If clsCld.GetCloud_DeviceBySerial(txtDeviceKey.Text).Rows.Count = 0 Then
+					Throw New Exception("Abort. No device found with this Serial Number.")
+				End If
+				clsCld.SyncDeviceFromCloud_BySerial(txtDeviceKey.Text)
 			ElseIf paction = clsGeneral.PageAction.Edit Then
 				' Saving an unchanged key keeps the dialog open without setting a result.
 				If initialkey = txtDeviceKey.Text Then

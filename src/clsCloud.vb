@@ -72,7 +72,7 @@ Public Class clsCloud
             Dim da As New SQLiteDataAdapter(cmd)
             Dim dt_last_row As New DataTable
             da.Fill(dt_last_row)
-            If dt_last_row.Rows.Count > 0 Then
+            If dt_last_row.Rows.Count > 0 AndAlso Not IsDBNull(dt_last_row.Rows(0)(0)) Then
                 prev_row_id = Convert.ToInt16(dt_last_row.Rows(0)(0))
             End If
 
@@ -122,7 +122,7 @@ Public Class clsCloud
             cmd.CommandText = "SELECT MAX(POIDCatID) FROM tblPrinterOIDCategory"
             dbconn.Open()
             Dim result = cmd.ExecuteScalar
-            prev_row_id = result
+            If Not IsDBNull(result) Then prev_row_id = result
             Dim tran As SQLiteTransaction = dbconn.BeginTransaction()
             With tran
                 For Each recrow As DataRow In dt.Rows
@@ -162,7 +162,7 @@ Public Class clsCloud
             cmd.CommandText = "SELECT MAX(POID) FROM tblPrinterOID"
             dbconn.Open()
             Dim result = cmd.ExecuteScalar
-            prev_row_id = result
+            If Not IsDBNull(result) Then prev_row_id = result
             Dim tran As SQLiteTransaction = dbconn.BeginTransaction()
             With tran
                 For Each recrow As DataRow In dt.Rows
