@@ -8,7 +8,7 @@ state=/tmp/quavodor
 mkdir -p "$state"
 
 need=()
-for package in mono-complete mariadb-server snmpd snmp xvfb sqlite3; do
+for package in mono-complete mariadb-server snmpd xvfb sqlite3; do
     dpkg -s "$package" >/dev/null 2>&1 || need+=("$package")
 done
 if [ ${#need[@]} -gt 0 ]; then
@@ -54,7 +54,7 @@ fi
 
 case "${1:-}" in
     test)
-        dotnet test tests/QuavoDor.Tests/QuavoDor.Tests.vbproj
+        dotnet test tests/QuavoDor.Tests/QuavoDor.Tests.vbproj --blame-hang-timeout 2min
         ;;
     start)
         dotnet build src/QuavoDor.vbproj -nologo -v q
