@@ -1,4 +1,5 @@
 Imports System.Configuration
+Imports System.Data.Common
 Imports System.Data.SQLite
 Imports System.IO
 Imports System.Reflection
@@ -32,27 +33,26 @@ Module TestSupport
     End Function
 
     Function LocalQuery(sql As String, ParamArray values As Object()) As DataTable
-        Using conn As New SQLiteConnection("Data Source=pms.db")
-            Dim cmd As New SQLiteCommand(sql, conn)
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            Dim dt As New DataTable
-            Dim da As New SQLiteDataAdapter(cmd)
-            da.Fill(dt)
-            Return dt
-        End Using
+        Return Query(New SQLiteConnection("Data Source=pms.db"), sql, values)
     End Function
 
     Function CloudQuery(sql As String, ParamArray values As Object()) As DataTable
-        Using conn As New MySqlConnection(CloudConnectionString())
-            Dim cmd As New MySqlCommand(sql, conn)
+        Return Query(New MySqlConnection(CloudConnectionString()), sql, values)
+    End Function
+
+    Private Function Query(conn As DbConnection, sql As String, values As Object()) As DataTable
+        Using conn
+            conn.Open()
+            Dim cmd As DbCommand = conn.CreateCommand()
+            cmd.CommandText = sql
             For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Dim param As DbParameter = cmd.CreateParameter()
+                param.ParameterName = "@p" & i
+                param.Value = values(i)
+                cmd.Parameters.Add(param)
             Next
             Dim dt As New DataTable
-            Dim da As New MySqlDataAdapter(cmd)
-            da.Fill(dt)
+            dt.Load(cmd.ExecuteReader())
             Return dt
         End Using
     End Function
