@@ -8,7 +8,7 @@ state=/tmp/quavodor
 mkdir -p "$state"
 
 need=()
-for package in mono-complete mariadb-server snmpd xvfb sqlite3; do
+for package in mono-complete mariadb-server snmpd xvfb xauth sqlite3; do
     dpkg -s "$package" >/dev/null 2>&1 || need+=("$package")
 done
 if [ ${#need[@]} -gt 0 ]; then
@@ -44,23 +44,19 @@ for n in 1 2; do
     fi
 done
 
-if [ -z "${DISPLAY:-}" ]; then
-    export DISPLAY=:99
-    if ! [ -e /tmp/.X11-unix/X99 ]; then
-        Xvfb :99 -screen 0 1280x800x24 >"$state/xvfb.log" 2>&1 &
-        sleep 2
-    fi
-fi
+# Forms need an X display: the tests always get their own Xvfb, the program one when there is none.
+xvfb=(xvfb-run -a -s "-screen 0 1280x800x24")
 
 case "${1:-}" in
     test)
-        dotnet test tests/QuavoDor.Tests/QuavoDor.Tests.vbproj --blame-hang-timeout 2min
+        "${xvfb[@]}" dotnet test tests/QuavoDor.Tests/QuavoDor.Tests.vbproj --blame-hang-timeout 2min
         ;;
     start)
         dotnet build src/QuavoDor.vbproj -nologo -v q
         cd src/bin/Debug/net48
         [ -f pms.db ] || sqlite3 pms.db <pms.sql
-        exec mono QuavoDor.exe
+        [ -n "${DISPLAY:-}" ] && xvfb=()
+        exec "${xvfb[@]}" mono QuavoDor.exe
         ;;
     *)
         echo "usage: stubs/run.sh test|start" >&2
