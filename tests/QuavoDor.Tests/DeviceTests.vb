@@ -12,14 +12,8 @@ Public Class DeviceTests
         Try
             frm.ShowForm(clsGeneral.EstablishConnection_SQLite())
 
-            Dim shown As New List(Of String)
-            For Each row As DataGridViewRow In frm.dgvDevice.Rows
-                If Not row.IsNewRow Then
-                    shown.Add(String.Join("|", row.Cells("DeviceName").Value, row.Cells("ModelName").Value,
-                                          row.Cells("SerialNumber").Value, row.Cells("IPAddress").Value))
-                End If
-            Next
-            Assert.Equal({"Front Office|Acme ColorLaser 400|SN-1001|127.0.0.1", "Back Office|Acme OfficeJet 250|SN-1002|127.0.0.2"}, shown)
+            Assert.Equal({"Front Office|Acme ColorLaser 400|SN-1001|127.0.0.1", "Back Office|Acme OfficeJet 250|SN-1002|127.0.0.2"},
+                         GridLines(frm.dgvDevice, "DeviceName", "ModelName", "SerialNumber", "IPAddress"))
         Finally
             frm.Dispose()
         End Try

@@ -2,17 +2,7 @@ Imports Xunit
 
 Public Class HomeTests
 
-    Private Shared Function GridLines(frm As FrmHome) As List(Of String)
-        Dim shown As New List(Of String)
-        For Each row As DataGridViewRow In frm.dgvDevice.Rows
-            If Not row.IsNewRow Then
-                shown.Add(String.Join("|", row.Cells("DeviceName").Value, row.Cells("BlackInk").Value, row.Cells("CyanInk").Value,
-                                      row.Cells("YellowInk").Value, row.Cells("MagentaInk").Value, row.Cells("Status").Value,
-                                      row.Cells("Details").Value))
-            End If
-        Next
-        Return shown
-    End Function
+    Private Shared ReadOnly Columns As String() = {"DeviceName", "BlackInk", "CyanInk", "YellowInk", "MagentaInk", "Status", "Details"}
 
     <Fact>
     Sub Home_SyncsThenShowsEachDevicesTonerStatusAndMessage()
@@ -22,7 +12,7 @@ Public Class HomeTests
         Try
             frm.ShowForm(clsGeneral.EstablishConnection_SQLite())
 
-            Assert.Equal({"Front Office|80|65|35|50|Running|Ready", "Back Office|20|90|10|75|Warning|Toner Low"}, GridLines(frm))
+            Assert.Equal({"Front Office|80|65|35|50|Running|Ready", "Back Office|20|90|10|75|Warning|Toner Low"}, GridLines(frm.dgvDevice, Columns))
         Finally
             frm.Dispose()
         End Try
@@ -38,7 +28,7 @@ Public Class HomeTests
         Try
             frm.ShowForm(clsGeneral.EstablishConnection_SQLite())
 
-            Assert.Equal({"Front Office|80|65|35|50|Idle|Ready"}, GridLines(frm))
+            Assert.Equal({"Front Office|80|65|35|50|Idle|Ready"}, GridLines(frm.dgvDevice, Columns))
         Finally
             frm.Dispose()
         End Try

@@ -62,6 +62,12 @@ Module TestSupport
         Return dt.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToList()
     End Function
 
+    ''' <summary>The rows a grid shows as "a|b|c" lines of the given columns.</summary>
+    Function GridLines(grid As DataGridView, ParamArray columns As String()) As List(Of String)
+        Return grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).
+            Select(Function(r) String.Join("|", columns.Select(Function(c) r.Cells(c).Value))).ToList()
+    End Function
+
     ''' <summary>Adds the cloud's devices to pms.db by serial number, as Add Device does.</summary>
     Sub AddDevices(ParamArray serials As String())
         For Each serial As String In serials
