@@ -11,7 +11,7 @@ Public Class Form1
         Dim dtDeviceList As DataTable = CType(GetDeviceList_IntDB(), DataTable)
         ListBox1.Items.Clear()
         For i = 0 To dtDeviceList.Rows.Count - 1
-            ' Column 0 is DeviceID; the list text is later used as the device key for cloud sync.
+            ' Column 0 is DeviceKey; the list text is later used as the device key for cloud sync.
             ListBox1.Items.Add(dtDeviceList.Rows(i).Item(0).ToString)
         Next
 
@@ -20,7 +20,7 @@ Public Class Form1
     Private Function GetDeviceList_IntDB()
         Dim dt As DataTable
         ' Assuming you already have an open connection to the database.
-        Dim DataCMD As New SQLite.SQLiteCommand("SELECT DeviceID FROM tblDevice WHERE Del=0", dbconn)
+        Dim DataCMD As New SQLite.SQLiteCommand("SELECT DeviceKey FROM tblDevice WHERE Del=0", dbconn)
         Dim DataDA As New SQLite.SQLiteDataAdapter(DataCMD)
         dt = New DataTable
         DataDA.Fill(dt)
@@ -56,7 +56,7 @@ Public Class Form1
         Dim clsSnmp As New clsPrinterSNMP
 
         For i = 0 To alllistcount - 1
-            Dim DeviceID = "DEV-001"
+            Dim DeviceID = ListBox1.Items(i).ToString
             Dim hostIP As String = CStr(clsoid.GetHostIP_ByDeviceKey(DeviceID))
 
             'get value from printer oid

@@ -17,9 +17,9 @@ Public Class clsGeneral
     ''' </summary>
     Public Shared Function EstablishConnection_SQLite()
         Try
-            ' The path is resolved against the current working directory, not the executable's
-            ' folder, so starting from another directory opens a different pms.db.
-            Dim aPath As String = System.Environment.CurrentDirectory
+            ' The path is resolved against the executable's folder, not the current working
+            ' directory, so starting from another directory opens the same pms.db.
+            Dim aPath As String = System.AppDomain.CurrentDomain.BaseDirectory
             Dim cs As String = "Data Source=" & System.IO.Path.Combine(aPath, "pms.db")
             Dim con As SQLiteConnection = New SQLiteConnection(cs)
             con.Open()

@@ -52,7 +52,7 @@ Public Class clsSyncJob
                 For Each dr As DataRow In dt.Rows
                     ' Rows without a DeviceID are not polled.
                     If Not IsDBNull(dr.Item("DeviceID")) Then
-                        GetUpdateFromDeviceList(dr.Item("DeviceKey"), dr.Item("DeviceIP"))
+                        GetUpdateFromDeviceList(dr.Item("DeviceKey").ToString, dr.Item("DeviceIP").ToString)
                     End If
                 Next
             End If
@@ -98,7 +98,7 @@ Public Class clsSyncJob
                         clsCloud2.PushLocalExeVersion(strVersion,
                                                       accountkey,
                                                       serial_number,
-                                                      dr.Item("DeviceKey"),
+                                                      dr.Item("DeviceKey").ToString,
                                                       accName,
                                                       strData)
 

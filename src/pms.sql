@@ -1,4 +1,4 @@
--- Schema of the local database pms.db, made in the program's working folder when there is none.
+-- Schema of the local database pms.db, made beside the program when there is none.
 CREATE TABLE tblGlobalVariable (Key TEXT PRIMARY KEY, Value TEXT, Del BOOLEAN NOT NULL DEFAULT 0);
 INSERT INTO tblGlobalVariable (Key, Value, Del) VALUES
     ('AccountKey', '', 0), ('AccountName', '', 0), ('AccountEmail', '', 0), ('AccountStatus', '', 0), ('ExpiredDate', '', 0);

@@ -51,6 +51,8 @@ Public Class SyncJobTests
     <Fact>
     Sub SyncJob_RefreshesDeviceFromCloud_AndStoresNothingForPrinterThatDoesNotAnswer()
         ResetDatabases()
+        ' A local device without an IP address or serial number comes first and is skipped.
+        LocalQuery("INSERT INTO tblDevice (DeviceKey, DeviceName) VALUES (@p0, @p1)", "DK-0009", "No Address")
         AddDevices("SN-1001", "SN-1002")
         CloudQuery("UPDATE tblDeviceMaster SET IPAddress=@p0 WHERE SerialNumber=@p1", "127.0.0.3", "SN-1002")
         Dim job As New clsSyncJob
@@ -59,20 +61,43 @@ Public Class SyncJobTests
         Assert.Equal("127.0.0.3", LocalQuery("SELECT DeviceIP FROM tblDevice WHERE DeviceKey=@p0", "DK-0002").Rows(0)(0))
         Assert.Empty(LocalQuery("SELECT * FROM tblDeviceSyncLog WHERE DeviceKey=@p0", "DK-0002").Rows)
         Assert.Equal(6, LocalQuery("SELECT * FROM tblDeviceSyncLog WHERE DeviceKey=@p0", "DK-0001").Rows.Count)
+        Assert.Equal(6, CloudQuery("SELECT * FROM tblDeviceDetailsLog").Rows.Count)
+    End Sub
+
+    <Fact>
+    Sub DashboardButton_ReadsEachListedPrinter_AndPushesTheReadings()
+        ResetDatabases()
+        AddDevices("SN-1001", "SN-1002")
+        Dim cloud As New clsCloud
+        cloud.SyncSettingFromCloud()
+        Dim frm As New Form1
+        Try
+            frm.ShowForm(clsGeneral.EstablishConnection_SQLite())
+            frm.Button1.PerformClick()
+
+            Assert.Equal({"DK-0001|6", "DK-0002|6"}, Lines(CloudQuery("SELECT DeviceKey, COUNT(*) FROM tblDeviceDetailsLog GROUP BY DeviceKey ORDER BY DeviceKey")))
+        Finally
+            frm.Dispose()
+        End Try
     End Sub
 
     <Fact>
     Sub VersionPing_WritesOneVersionRowPerDevice()
         ResetDatabases()
+        ' A local device without a device key comes first and still gets its row.
+        LocalQuery("INSERT INTO tblDevice (SerialNumber, DeviceName) VALUES (@p0, @p1)", "SN-0009", "No Key")
         AddDevices("SN-1001", "SN-1002")
+        ' Started from another working folder, as from a shortcut, it still uses the pms.db beside it.
+        Environment.CurrentDirectory = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "quavodor-elsewhere")).FullName
         Try
             Dim job As New clsSyncJob
             job.JobStart_231002()
 
             Dim rows As List(Of String) = Lines(CloudQuery("SELECT TextData FROM tblClientPingLog WHERE TextCategory=@p0 ORDER BY LogID", "VERSION"))
-            Assert.Equal(2, rows.Count)
-            Assert.StartsWith("Version:Version: 2.0.1.231215;Serial:SN-1001;DeviceKey:DK-0001;", rows(0))
-            Assert.StartsWith("Version:Version: 2.0.1.231215;Serial:SN-1002;DeviceKey:DK-0002;", rows(1))
+            Assert.Equal(3, rows.Count)
+            Assert.StartsWith("Version:Version: 2.0.1.231215;Serial:SN-0009;DeviceKey:;", rows(0))
+            Assert.StartsWith("Version:Version: 2.0.1.231215;Serial:SN-1001;DeviceKey:DK-0001;", rows(1))
+            Assert.StartsWith("Version:Version: 2.0.1.231215;Serial:SN-1002;DeviceKey:DK-0002;", rows(2))
         Finally
             Global.QuavoDor.My.MyProject.Forms.MDIParent1.Dispose()
         End Try

@@ -8,7 +8,7 @@ Imports MySql.Data.MySqlClient
 <Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Each test starts from a fresh pms.db, made from the shipped schema in the working folder, and
+''' Each test starts from a fresh pms.db, made from the shipped schema beside the program, and
 ''' from the cloud stand-in's own tables and sample rows. Values in SQL go in as @p0, @p1, ...
 ''' </summary>
 Module TestSupport
