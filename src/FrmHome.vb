@@ -71,6 +71,8 @@ Public Class FrmHome
             sda = New SQLiteDataAdapter(scmd)
             sds = New DataSet
             sda.Fill(sds)
+            sda.Dispose()
+            scmd.Dispose()
 
             ' Clearing first lets iRowCount match the index of the row added by each Rows.Add
             ' below, starting from 0.
@@ -182,27 +184,29 @@ Public Class FrmHome
         Protected Overrides Function GetFormattedValue(value As Object, rowIndex As Integer, ByRef cellStyle As DataGridViewCellStyle, valueTypeConverter As TypeConverter, formattedValueTypeConverter As TypeConverter, context As DataGridViewDataErrorContexts) As Object
 
             Dim bmp As Bitmap
-            bmp = New Bitmap(Me.Size.Width, Me.Size.Height)
+            bmp = New Bitmap(GetSize(rowIndex).Width, GetSize(rowIndex).Height)
 
             Using g As Graphics = Graphics.FromImage(bmp)
 
                 Dim percent As Double = 0
-                Double.TryParse(Convert.ToString(Me.Value), percent)
+                Double.TryParse(Convert.ToString(value), percent)
                 Dim text As String = (percent.ToString & " %")
                 Dim font As New Font("Verdana", 10, FontStyle.Regular)
                 Dim textWidth As Integer = g.MeasureString(text, font).Width
                 Dim textHeight As Integer = g.MeasureString(text, font).Height
 
-                g.DrawRectangle(Pens.Black, 2, 2, Me.Size.Width - 6, Me.Size.Height - 6)
+                g.DrawRectangle(Pens.Black, 2, 2, GetSize(rowIndex).Width - 6, GetSize(rowIndex).Height - 6)
                 ' Fill width is the inner width times percent. For example, a cell 106 wide gives
                 ' an inner width of 100, so 40 percent fills 40 pixels.
-                g.FillRectangle(Brushes.Blue, 3, 3, CInt(((Me.Size.Width - 6) * percent / 100)), Me.Size.Height - 7)
+                g.FillRectangle(Brushes.Blue, 3, 3, CInt(((GetSize(rowIndex).Width - 6) * percent / 100)), GetSize(rowIndex).Height - 7)
 
                 Dim rf As New RectangleF(0, 0, bmp.Width, bmp.Height)
                 Dim strFormat As New StringFormat()
                 strFormat.Alignment = StringAlignment.Center
 
                 g.DrawString(text, font, Brushes.Red, rf, strFormat)
+                font.Dispose()
+                strFormat.Dispose()
 
             End Using
 

@@ -33,7 +33,7 @@ Public Class clsGeneral
 
     ''' <summary>
     ''' Only rows not flagged deleted are updated. An unknown key changes nothing, and errors inside
-    ''' the Try are dropped without logging.
+    ''' the Try are passed on to the caller.
     ''' </summary>
     Public Shared Sub UpdateTblGlobalVariable(Key As String, Value As String)
         Dim dbconn As SQLiteConnection = EstablishConnection_SQLite()
@@ -47,6 +47,7 @@ Public Class clsGeneral
             dbconn.Close()
         Catch exp As Exception
             If dbconn.State = ConnectionState.Open Then dbconn.Close()
+            Throw
         End Try
 
     End Sub

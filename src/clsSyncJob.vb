@@ -159,6 +159,7 @@ Public Class clsSyncJob
 
             Dim ping = New System.Net.NetworkInformation.Ping()
             Dim reply As System.Net.NetworkInformation.PingReply = ping.Send(hostip, 3000)
+            ping.Dispose()
 
             If reply.Status <> Net.NetworkInformation.IPStatus.Success Then
                 Throw New Exception("Error in Ping IP:" & hostip & ";" & reply.Status.ToString)
