@@ -36,9 +36,9 @@ Public Class Form1
             Dim alllistcount = ListBox1.Items.Count
             Dim i = 0
             For i = 0 To alllistcount - 1
-                Dim DeviceID = ListBox1.Items(i).ToString
+                Dim DeviceKey = ListBox1.Items(i).ToString
                 ' An exception here ends the loop, so later devices in the list are not synced.
-                cloud.SyncDeviceFromCloud(DeviceID)
+                cloud.SyncDeviceFromCloud(DeviceKey)
             Next
 
         Catch ex As Exception
@@ -56,11 +56,11 @@ Public Class Form1
         Dim clsSnmp As New clsPrinterSNMP
 
         For i = 0 To alllistcount - 1
-            Dim DeviceID = ListBox1.Items(i).ToString
-            Dim hostIP As String = CStr(clsoid.GetHostIP_ByDeviceKey(DeviceID))
+            Dim DeviceKey = ListBox1.Items(i).ToString
+            Dim hostIP As String = CStr(clsoid.GetHostIP_ByDeviceKey(DeviceKey))
 
             'get value from printer oid
-            clsSnmp.GetPrinterInfo(hostIP, DeviceID)
+            clsSnmp.GetPrinterInfo(hostIP, DeviceKey)
         Next
 
     End Sub

@@ -121,7 +121,7 @@ Public Class MDIParent1
         End If
     End Sub
 
-    Private Sub btnAddDevice_Click(sender As Object, e As EventArgs) Handles btnDevice.Click
+    Private Sub btnDevice_Click(sender As Object, e As EventArgs) Handles btnDevice.Click
         ' The result is ignored here, so the device list is shown again even when it is already
         ' current.
         Panel_Check("FrmDevices")

@@ -19,11 +19,11 @@ Public Class clsSyncJob
 
             GetUpdateFromCloudServer_Setting()
 
-            Dim dt_cloud As DataTable = clsCloud.DAL_GetDeviceList_IntDB
+            Dim dt_devices As DataTable = clsCloud.DAL_GetDeviceList_IntDB
 
-            If dt_cloud.Rows.Count > 0 Then
+            If dt_devices.Rows.Count > 0 Then
 
-                For Each dr As DataRow In dt_cloud.Rows
+                For Each dr As DataRow In dt_devices.Rows
                     If Not IsDBNull(dr.Item("SerialNumber")) Then
 
                         ' A fresh clsCloud is created for each serial number.
@@ -31,11 +31,11 @@ Public Class clsSyncJob
 
                         Dim serial_number As String = dr.Item("SerialNumber")
 
-                        Dim dt_cloud_rundll As DataTable = clsCloud2.GetCloud_DeviceBySerial(serial_number)
+                        Dim dt_cloud_device As DataTable = clsCloud2.GetCloud_DeviceBySerial(serial_number)
 
                         ' A device is synced only when the cloud returns at least one row for its
                         ' serial.
-                        If dt_cloud_rundll.Rows.Count > 0 Then
+                        If dt_cloud_device.Rows.Count > 0 Then
 
                             clsCloud2.SyncDeviceFromCloud_BySerial(serial_number)
 
@@ -44,7 +44,7 @@ Public Class clsSyncJob
                 Next
             End If
 
-            ' This is read again instead of reusing dt_cloud, so the polling below sees the
+            ' This is read again instead of reusing dt_devices, so the polling below sees the
             ' updates applied above.
             Dim dt As DataTable = clsCloud.DAL_GetDeviceList_IntDB
 
@@ -78,12 +78,12 @@ Public Class clsSyncJob
             Dim strVersion As String = MDIParent1.lblVersion.Text
             Dim accName As String = clsAcc.DAL_GBL_GetAccountName
 
-            Dim dt_cloud As DataTable = clsCloud.DAL_GetDeviceList_IntDB
+            Dim dt_devices As DataTable = clsCloud.DAL_GetDeviceList_IntDB
 
-            If dt_cloud.Rows.Count > 0 Then
+            If dt_devices.Rows.Count > 0 Then
 
 
-                For Each dr As DataRow In dt_cloud.Rows
+                For Each dr As DataRow In dt_devices.Rows
                     If Not IsDBNull(dr.Item("SerialNumber")) Then
 
                         Dim clsCloud2 = New clsCloud
