@@ -16,9 +16,9 @@ Public Class FrmAddDevice
 	Public Sub ShowForm(id As String, key As String, action As String, conn As System.Data.SQLite.SQLiteConnection)
 		Try
 
-			If CDbl(action) = 1 Then
+			If CDbl(action) = clsGeneral.PageAction.Add Then
 				paction = clsGeneral.PageAction.Add
-			ElseIf CDbl(action) = 2 Then
+			ElseIf CDbl(action) = clsGeneral.PageAction.Edit Then
 				paction = clsGeneral.PageAction.Edit
 			Else
 				Throw New Exception("There are no action command found. Please contact administrator.")

@@ -105,7 +105,7 @@ Public Class FrmDevices
 #Region "EVENTS"
     Private Sub btnAddDevice_Click(sender As Object, e As EventArgs) Handles btnAddDevice.Click
         Dim ofrm As New FrmAddDevice
-        ofrm.ShowForm(1, "TEST", 1, dbconn)
+        ofrm.ShowForm(1, "TEST", clsGeneral.PageAction.Add, dbconn)
         ' Only an OK result reloads the list; any other result leaves the grid as it was.
         If ofrm.DialogResult = DialogResult.OK Then
             LoadGridView2()

@@ -27,7 +27,7 @@ Public Class DeviceTests
                                   frm.txtDeviceKey.Text = "SN-1002"
                                   frm.btnOK.PerformClick()
                               End Sub
-        frm.ShowForm(1, "TEST", 1, clsGeneral.EstablishConnection_SQLite())
+        frm.ShowForm(1, "TEST", clsGeneral.PageAction.Add, clsGeneral.EstablishConnection_SQLite())
 
         Assert.Equal(DialogResult.OK, frm.DialogResult)
         Assert.Equal({"DK-0002|Back Office|2|127.0.0.2|SN-1002"},
