@@ -183,8 +183,9 @@ Public Class FrmHome
         ''' </summary>
         Protected Overrides Function GetFormattedValue(value As Object, rowIndex As Integer, ByRef cellStyle As DataGridViewCellStyle, valueTypeConverter As TypeConverter, formattedValueTypeConverter As TypeConverter, context As DataGridViewDataErrorContexts) As Object
 
+            Dim cellSize As Size = GetSize(rowIndex)
             Dim bmp As Bitmap
-            bmp = New Bitmap(GetSize(rowIndex).Width, GetSize(rowIndex).Height)
+            bmp = New Bitmap(cellSize.Width, cellSize.Height)
 
             Using g As Graphics = Graphics.FromImage(bmp)
 
@@ -195,10 +196,10 @@ Public Class FrmHome
                 Dim textWidth As Integer = g.MeasureString(text, font).Width
                 Dim textHeight As Integer = g.MeasureString(text, font).Height
 
-                g.DrawRectangle(Pens.Black, 2, 2, GetSize(rowIndex).Width - 6, GetSize(rowIndex).Height - 6)
+                g.DrawRectangle(Pens.Black, 2, 2, cellSize.Width - 6, cellSize.Height - 6)
                 ' Fill width is the inner width times percent. For example, a cell 106 wide gives
                 ' an inner width of 100, so 40 percent fills 40 pixels.
-                g.FillRectangle(Brushes.Blue, 3, 3, CInt(((GetSize(rowIndex).Width - 6) * percent / 100)), GetSize(rowIndex).Height - 7)
+                g.FillRectangle(Brushes.Blue, 3, 3, CInt(((cellSize.Width - 6) * percent / 100)), cellSize.Height - 7)
 
                 Dim rf As New RectangleF(0, 0, bmp.Width, bmp.Height)
                 Dim strFormat As New StringFormat()
