@@ -16,7 +16,7 @@ Module TestSupport
     Sub ResetDatabases()
         Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
         File.Delete("pms.db")
-        Using conn As New SQLiteConnection("Data Source=pms.db")
+        Using conn As SQLiteConnection = clsGeneral.EstablishConnection_SQLite()
             conn.Open()
             Using cmd As New SQLiteCommand(File.ReadAllText("pms.sql"), conn)
                 cmd.ExecuteNonQuery()
@@ -33,7 +33,7 @@ Module TestSupport
     End Function
 
     Function LocalQuery(sql As String, ParamArray values As Object()) As DataTable
-        Return Query(New SQLiteConnection("Data Source=pms.db"), sql, values)
+        Return Query(clsGeneral.EstablishConnection_SQLite(), sql, values)
     End Function
 
     Function CloudQuery(sql As String, ParamArray values As Object()) As DataTable
